@@ -45,14 +45,13 @@ Public Class LSPro
     End Function
 
     ''' <summary>
-    ''' The user a token was issued to. A token that Login never issued throws.
+    ''' Throws for a token that Login never issued.
     ''' </summary>
-    Private Shared Function SignedIn(ByVal token As String) As User
+    Private Shared Sub SignedIn(ByVal token As String)
         If (Not Issued(token)) Then
             Throw New UnauthorizedAccessException("The access token is not valid.")
         End If
-        Return _tokens(token)
-    End Function
+    End Sub
 
     Public Shared Function Login(ByVal userName As String, ByVal password As String) As String
         Dim u As User = _users.Find(Function(x) x.Login = userName AndAlso x.Password = password)
