@@ -41,8 +41,8 @@ Public Class StatusHistory
 
         If (Not String.IsNullOrEmpty(Request("userkey"))) Then
             ' Query-string decoding turns '+' into a space, so spaces are turned back into '+'
-            ' before matching a key. A key not found among the items makes this assignment throw.
-            Me.ddlUser.SelectedValue = Request("userkey").Replace(" ", "+").Replace("\/", "/")
+            ' before matching a key. A key not found among the items leaves the placeholder selected.
+            Me.ddlUser.SelectedIndex = Me.ddlUser.Items.IndexOf(Me.ddlUser.Items.FindByValue(Request("userkey").Replace(" ", "+").Replace("\/", "/")))
         End If
 
     End Sub
